@@ -128,6 +128,11 @@ Public Class frmcnfg
         Dim softwareKey As RegistryKey
         softwareKey = Registry.CurrentUser
         softwareKey = softwareKey.OpenSubKey("Software\\Test Screen Saver")
+        ' On a first run the key does not exist yet, so the screen saver's defaults are written.
+        If softwareKey Is Nothing Then
+            frmscr.createRegistryEntries()
+            softwareKey = Registry.CurrentUser.OpenSubKey("Software\\Test Screen Saver")
+        End If
         Dim bold = softwareKey.GetValue("Bold")
         Dim gdicharset = softwareKey.GetValue("Gdicharset")
         Dim gdiverticalfont = softwareKey.GetValue("Gdiverticalfont")

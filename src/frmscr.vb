@@ -214,7 +214,7 @@ Public Class frmscr
         Return result
     End Function
 
-    Function startWortschatzErstellen() As String
+    Shared Function startWortschatzErstellen() As String
 
         ' False overwrites any existing standard.csv.
         Dim sw As New StreamWriter(Application.StartupPath & "\Wortschatz\" & "standard.csv", False, System.Text.Encoding.Default)
@@ -237,7 +237,7 @@ Public Class frmscr
     ''' The default word list is created first, so its path can be stored along with the colour and
     ''' font values.
     ''' </summary>
-    Sub createRegistryEntries()
+    Shared Sub createRegistryEntries()
         '### SET UP REGISTRY'
         Dim Wortschatz As String = startWortschatzErstellen()
 
