@@ -87,6 +87,7 @@ Public Class frmcnfg
         schriftKey.SetValue("Unit", unit)
         schriftKey.SetValue("Style", style)
         schriftKey.Close()
+        softwareKey.Close()
 
         Dim key As RegistryKey
         Dim farbKey As RegistryKey
@@ -111,17 +112,21 @@ Public Class frmcnfg
         wortschatzKey.SetValue("Wortschatz", wortSchatz)
 
         wortschatzKey.Close()
+        key.Close()
+        saverKey2.Close()
         Me.Close()
     End Sub
 
     Private Sub btnColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColor.Click
-        ColorDialog1.ShowDialog()
-        Me.lblVorschau.ForeColor = ColorDialog1.Color
+        If ColorDialog1.ShowDialog() = DialogResult.OK Then
+            Me.lblVorschau.ForeColor = ColorDialog1.Color
+        End If
     End Sub
 
     Private Sub btnSchrift_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSchrift.Click
-        FontDialog1.ShowDialog()
-        Me.lblVorschau.Font = FontDialog1.Font
+        If FontDialog1.ShowDialog() = DialogResult.OK Then
+            Me.lblVorschau.Font = FontDialog1.Font
+        End If
     End Sub
 
     Sub frmcnfg_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -212,10 +217,16 @@ Public Class frmcnfg
         If comboWortschatz.Items.Count = 0 Then
             startWortschatz()
         Else
-            ' Sorting comes before the selection, so the alphabetically first list is picked.
-            ' Setting SelectedIndex raises SelectedIndexChanged, which sets wortSchatz.
+            ' Sorting comes before the selection, so the alphabetically first list is picked
+            ' unless the stored list is in the folder. Setting SelectedIndex raises
+            ' SelectedIndexChanged, which sets wortSchatz.
             comboWortschatz.Sorted = True
             comboWortschatz.SelectedIndex = 0
+            For Each worte In comboWortschatz.Items
+                If wortschatzDatei = Application.StartupPath & "\Wortschatz\" & worte & ".csv" Then
+                    comboWortschatz.SelectedItem = worte
+                End If
+            Next
 
         End If
     End Sub
@@ -260,6 +271,7 @@ Public Class frmcnfg
     ''' </summary>
     Public Function startWortschatzErstellen() As String
         Dim writer As System.IO.StreamWriter
+        Directory.CreateDirectory(Application.StartupPath & "\Wortschatz")
         writer = New System.IO.StreamWriter(Application.StartupPath & "\Wortschatz\standard.csv")
         writer.WriteLine("manzana;Apfel")
 

@@ -95,7 +95,7 @@ Public Class frmscr
 
     Private Sub frmscr_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         lblMessage.Left = GetScaleWidth(Me)
-        lblMessage.Top = ((GetScaleWidth(Me) - lblMessage.Height) / 3)
+        lblMessage.Top = ((Me.ClientSize.Height - lblMessage.Height) / 3)
 
     End Sub
 
@@ -139,9 +139,8 @@ Public Class frmscr
         key3.Close()
         Wortschatz = Wortschatz.ToString
 
-        ' When the configured file is missing, the default list is rewritten. The Wortschatz
-        ' folder beside the executable must already exist, because StreamWriter does not create
-        ' folders.
+        ' When the configured file is missing, the default list is rewritten, in the Wortschatz
+        ' folder beside the executable.
         If Not System.IO.File.Exists(Wortschatz) Then
             Wortschatz = startWortschatzErstellen()
         End If
@@ -160,6 +159,7 @@ Public Class frmscr
             lines = lines + 1
 
         Loop Until sr.EndOfStream
+        sr.Close()
 
         Dim newArray As New ArrayList(lines)
 
@@ -170,6 +170,7 @@ Public Class frmscr
             neueZeile = Replace(line, ";", " - ")
             newArray.Add(neueZeile)
         Loop Until sz.EndOfStream
+        sz.Close()
         newArray.Sort()
 
         Me.zeilenuebergabe = lines
@@ -216,7 +217,8 @@ Public Class frmscr
 
     Shared Function startWortschatzErstellen() As String
 
-        ' False overwrites any existing standard.csv.
+        ' The folder is created if it is missing. False overwrites any existing standard.csv.
+        Directory.CreateDirectory(Application.StartupPath & "\Wortschatz")
         Dim sw As New StreamWriter(Application.StartupPath & "\Wortschatz\" & "standard.csv", False, System.Text.Encoding.Default)
         sw.WriteLine("totalmente;völlig")
         sw.WriteLine("ferrocarril;Eisenbahn")
@@ -275,6 +277,7 @@ Public Class frmscr
         keyFontSub.SetValue("Unit", Unit)
         keyFontSub.SetValue("Style", Style)
         keyFontSub.Close()
+        keyFont.Close()
 
         Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
         Dim keySub As RegistryKey = key.CreateSubKey("Test Screen Saver")
@@ -290,6 +293,8 @@ Public Class frmscr
         Dim keySub2 As RegistryKey = key.CreateSubKey("Test Screen Saver")
         keySub2.SetValue("Wortschatz", Wortschatz)
         keySub2.Close()
+        key.Close()
+        key2.Close()
     End Sub
 
     ''' <summary>

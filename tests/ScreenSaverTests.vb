@@ -8,10 +8,6 @@ Public Class ScreenSaverTests
     ReadOnly Cyan As Color = Color.FromArgb(255, 0, 255, 255)
 
     Shared Sub ResetSettings()
-        ' frmscr.import leaves its readers open; finalizing them lets the next rewrite of
-        ' standard.csv through.
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
         Registry.CurrentUser.DeleteSubKeyTree(SettingsKey, False)
     End Sub
 
@@ -31,6 +27,7 @@ Public Class ScreenSaverTests
     <Fact>
     Sub ScreenSaverFirstRunShowsAPairInTheStoredColourMovesAndClosesOnAKey()
         ResetSettings()
+        IO.Directory.Delete(Application.StartupPath & "/Wortschatz", True)
         Dim form As New frmscr
         form.Show()
         Assert.Equal("Arial", Registry.CurrentUser.OpenSubKey(SettingsKey).GetValue("Schriftname"))
@@ -70,6 +67,14 @@ Public Class ScreenSaverTests
         Dim dialog As New frmcnfg
         dialog.Show()
         Assert.Equal(Cyan, dialog.lblVorschau.ForeColor)
+        ' The colour dialog is cancelled: the preview keeps its colour.
+        Dim cancel As New Timer With {.Interval = 500, .Enabled = True}
+        AddHandler cancel.Tick, Sub()
+                                    cancel.Stop()
+                                    Application.OpenForms.Cast(Of Form).Last().Close()
+                                End Sub
+        dialog.btnColor.PerformClick()
+        Assert.Equal(Cyan, dialog.lblVorschau.ForeColor)
         Assert.Equal({"standard", "zweite"}, dialog.comboWortschatz.Items.Cast(Of String))
         dialog.comboWortschatz.SelectedIndex = 1
         dialog.lblVorschau.ForeColor = Color.Red
@@ -80,6 +85,7 @@ Public Class ScreenSaverTests
         dialog = New frmcnfg
         dialog.Show()
         Assert.Equal(Color.Red.ToArgb(), dialog.lblVorschau.ForeColor.ToArgb())
+        Assert.Equal("zweite", dialog.comboWortschatz.SelectedItem)
         dialog.lblVorschau.ForeColor = Color.Blue
         dialog.cmdcancel.PerformClick()
         Assert.Equal(255, CInt(key.GetValue("R")))
