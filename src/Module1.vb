@@ -63,7 +63,7 @@ Function GetScaleWidth(ByVal frm As Form) As Integer
             End If
             cont = Nothing
         Next
-        GetScaleWidth -= 4
+        GetScaleWidth -= frmedge
     End Function
 
 
