@@ -53,15 +53,13 @@ Function PrevInstance() As Boolean
 ''' </summary>
 Function GetScaleWidth(ByVal frm As Form) As Integer
         GetScaleWidth = frm.ClientSize.Width
-        Dim ctl As Control, cont As Control
+        Dim ctl As Control
         For Each ctl In frm.Controls
-            cont = ctl
-            If cont.GetContainerControl Is frm Then
-                If (cont.Dock = DockStyle.Left) Or (cont.Dock = DockStyle.Right) Then
-                    GetScaleWidth -= cont.Size.Width
+            If ctl.GetContainerControl Is frm Then
+                If (ctl.Dock = DockStyle.Left) Or (ctl.Dock = DockStyle.Right) Then
+                    GetScaleWidth -= ctl.Size.Width
                 End If
             End If
-            cont = Nothing
         Next
         GetScaleWidth -= frmedge
     End Function
