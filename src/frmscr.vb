@@ -79,10 +79,9 @@ Public Class frmscr
 
         'Kein System-Screensaver
         Dim x As Integer
-        Dim result As Integer
         ' This marks a screensaver as running. Closing resets the flag to 0, so the two calls must
         ' stay paired.
-        result = CInt(SystemParametersInfo(SPI_SCREENSAVERRUNNING, 1, x, 0))  ' Funktion aufrufen
+        SystemParametersInfo(SPI_SCREENSAVERRUNNING, 1, x, 0)  ' Funktion aufrufen
 
 
         lblMessage.Text = GetRandomWord()
@@ -103,8 +102,7 @@ Public Class frmscr
         Cursor.Show()   'Cursor wieder einblenden
 
         Dim x As Integer
-        Dim result As Integer
-        result = CInt(SystemParametersInfo(SPI_SCREENSAVERRUNNING, 0, x, 0))  ' Funktion aufrufen
+        SystemParametersInfo(SPI_SCREENSAVERRUNNING, 0, x, 0)  ' Funktion aufrufen
 
     End Sub
 
