@@ -100,9 +100,6 @@ Public Class frmcnfg
         farbKey.SetValue("Farbname", farbName)
         farbKey.Close()
 
-        Dim saverKey2 As Microsoft.Win32.RegistryKey
-        saverKey2 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
-
         Dim wortschatzKey As RegistryKey
         wortschatzKey = key.CreateSubKey("Test Screen Saver")
         If IsDBNull(wortSchatz) Then
@@ -113,7 +110,6 @@ Public Class frmcnfg
 
         wortschatzKey.Close()
         key.Close()
-        saverKey2.Close()
         Me.Close()
     End Sub
 

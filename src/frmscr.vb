@@ -287,12 +287,10 @@ Public Class frmscr
         keySub.SetValue("Farbname", Farbname)
         keySub.Close()
 
-        Dim key2 As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
         Dim keySub2 As RegistryKey = key.CreateSubKey("Test Screen Saver")
         keySub2.SetValue("Wortschatz", Wortschatz)
         keySub2.Close()
         key.Close()
-        key2.Close()
     End Sub
 
     ''' <summary>
